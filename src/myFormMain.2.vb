@@ -43,8 +43,6 @@ Partial Public Class myFormMain
     Dim TreeView_width As Integer
     Dim myLanguageNo As Integer    '言語ナンバー
 
-    Private Const WM_SETREDRAW As Integer = 11
-
     '全体設定読込
     Private Sub myReadXmlValue()
         ' LanguageNo is read last, so if any earlier key fails, myLanguageNo keeps its previous

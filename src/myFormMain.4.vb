@@ -21,8 +21,6 @@ Partial Public Class myFormMain
     Dim myDataGridView_FileInfo As DataGridView_field
     Dim myDataGridView_FolderInfo As DataGridView_field
 
-    Private Const WM_SETREDRAW As Integer = &HB
-
     ''' <summary>
     ''' Scans the top level of myPlaceSort into myFolderInfoCheck in two passes. The first pass
     ''' counts entries to size the array, and the second fills it.

@@ -110,9 +110,9 @@ Partial Public Class myFormMain
         'myRootPath: 最初の"\"をチェック
         Dim myDrivePath As String = System.IO.Path.GetPathRoot(myString)
 
-        ' Drops the trailing backslash of the root, "C:\" to "C:", to match the node text built in
-        ' myTreeView_Root_Initialize.
-        myFolderPath = myDrivePath.Substring(0, myDrivePath.Length - 1)
+        ' The drive's name without its backslash, "C:\" to "C:" (a mount point such as "/mnt/fat"
+        ' stays as it is), to match the node text built in myTreeView_Root_Initialize.
+        myFolderPath = New System.IO.DriveInfo(myString).Name.Replace("\", "")
 
 
         Dim i As Integer
@@ -143,7 +143,7 @@ Partial Public Class myFormMain
             ' runs Before_Expand, which replaces the dummy child with the real subfolders. The
             ' walk stops at the first segment equal to the last folder name.
             Do
-                Do Until myDirectoryName.Substring(i, 1) = "\"
+                Do Until myDirectoryName.Substring(i, 1) = "\" Or myDirectoryName.Substring(i, 1) = "/"
                     myBackslash = myDirectoryName.Substring(i, 1)
                     i += 1
                 Loop
@@ -577,6 +577,7 @@ Partial Public Class myFormMain
 #End Region
 
 #Region "myFormMain_event"
+    Private mousePoint As New Point
     ' Start Move form フォーム移動開始
     Private Sub myFormMain_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) _
         Handles ToolStripProgressBar1.MouseMove, Panel2.MouseMove, ToolStripStatusLabel1.MouseMove, StatusStrip1.MouseMove, Panel1.MouseMove, GroupBox_Language.MouseMove

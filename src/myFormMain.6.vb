@@ -83,6 +83,17 @@ Partial Public Class myFormMain
     ''' A wParam of 1 turns drawing back on and 0 suspends it.
     ''' </summary>
     Private Const WM_SETREDRAW As Integer = &HB '再描画に関する定数
+    Private Const WM_DEVICECHANGE As Integer = &H219 'デバイス変更通知
+    Private Const WM_HSCROLL As Integer = &H114
+    Private Const WM_VSCROLL As Integer = &H115
+
+    <DllImport("user32.dll")>
+    Private Shared Function SendMessage(ByVal hWnd As HandleRef, ByVal msg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As IntPtr
+    End Function
+
+    <DllImport("user32.dll")>
+    Private Shared Function ShowScrollBar(ByVal hWnd As IntPtr, ByVal wBar As SB, ByVal bShow As Boolean) As Boolean
+    End Function
 
     ''' <summary>
     ''' Controlの再描画の再開

@@ -51,7 +51,7 @@ Partial Public Class myFormMain
 
 
     'FormのLoad(最初の表示の直前に起こる)
-    Private Sub myFormMain_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub myFormMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         ' The argument folder and its flag are set before the settings are read and the form is
         ' initialized, so both calls run with them already known.
