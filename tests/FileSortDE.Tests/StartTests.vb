@@ -1,0 +1,18 @@
+Imports FileSortDE
+
+Public Class StartTests
+
+    <Fact>
+    Public Sub Start_OpensTheDefaultFolderAndListsItsFilesAndFolders()
+        Dim folder As String = NewFatFolder({"c.mp3", "a.mp3", "b.mp3"}, {"sub1"})
+        WriteSettings(Sub(o) o.myOptionItem.Default_Open_Folder = folder)
+
+        Using form As myFormMain = ShownMainForm()
+            Dim tree As TreeView = DirectCast(GetMember(form, "TreeView1"), TreeView)
+            Assert.Equal(folder, tree.SelectedNode.FullPath.Replace("\", "/"))
+            Assert.Equal({"c.mp3", "a.mp3", "b.mp3"}, Names(Grid(form, "myDataGridView_File")))
+            Assert.Equal({"sub1"}, Names(Grid(form, "myDataGridView_Folder")))
+        End Using
+    End Sub
+
+End Class
