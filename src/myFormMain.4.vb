@@ -9,11 +9,11 @@ Partial Public Class myFormMain
     Dim myTimerContinue As Boolean
 
     '連続の上下動作を一時停止させる時間
-    Dim myUpDownRepeat_1stTimer As Integer
+    Dim myUpDownRepeat_1stTimer As Integer = 500
     ''' <summary>
     ''' The repeat interval, in milliseconds, for Timer1 and Timer2 while a button is held.
     ''' </summary>
-    Dim myUpDownRepeat_2ndTimer As Integer
+    Dim myUpDownRepeat_2ndTimer As Integer = 100
 
     Dim myFilesInfoSortTemp As DBfield
     Dim myFolderInfoSortTemp As DBfield

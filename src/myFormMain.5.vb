@@ -578,6 +578,10 @@ Partial Public Class myFormMain
 
 #Region "myFormMain_event"
     Private mousePoint As New Point
+    Private Sub myFormMain_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) _
+        Handles ToolStripProgressBar1.MouseDown, Panel2.MouseDown, ToolStripStatusLabel1.MouseDown, StatusStrip1.MouseDown, Panel1.MouseDown, GroupBox_Language.MouseDown
+        mousePoint = e.Location
+    End Sub
     ' Start Move form フォーム移動開始
     Private Sub myFormMain_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) _
         Handles ToolStripProgressBar1.MouseMove, Panel2.MouseMove, ToolStripStatusLabel1.MouseMove, StatusStrip1.MouseMove, Panel1.MouseMove, GroupBox_Language.MouseMove
@@ -621,7 +625,7 @@ Partial Public Class myFormMain
 
         End If
     End Sub
-    Private Sub TreeView1_BeforeSelect()
+    Private Sub TreeView1_BeforeSelect() Handles TreeView1.BeforeSelect
     End Sub
     Private Sub TreeView1_CheckNowNode(sender As Object, e As EventArgs) Handles TreeView1.AfterSelect
         ' ツリー選択後
@@ -661,7 +665,7 @@ Partial Public Class myFormMain
         ToolStripProgressBar1.Value = 0
         ToolStripStatusLabel1.Text = myPlaceSort
     End Sub
-    Private Sub TreeView1_BeforeCollapse()
+    Private Sub TreeView1_BeforeCollapse() Handles TreeView1.BeforeCollapse
     End Sub
     Private Sub Before_Expand(sender As Object, e As TreeViewCancelEventArgs) _
         Handles TreeView1.BeforeExpand
@@ -735,7 +739,7 @@ Partial Public Class myFormMain
 
 #Region "myGroupBox_MouseAction_JPN_ENG"
 
-    Private Sub Language()
+    Private Sub Language() Handles RadioButton_Jpn.CheckedChanged, RadioButton_Eng.CheckedChanged
         ' RadioButton Language ＲＢ　言語
         If RadioButton_Jpn.Checked Then
             myLanguageNo = 0

@@ -105,7 +105,7 @@ Partial Public Class myFormMain
         SendMessage(New HandleRef(control, control.Handle), WM_SETREDRAW, New System.IntPtr(1), IntPtr.Zero)
 
         'ウィンドウを強制的に再描画
-        control.Invalidate()
+        control.Refresh()
     End Sub
     ''' <summary>
     ''' ツリー情報を出す

@@ -14,4 +14,4 @@ mkdir -p "$1"
 rm -f "$1.img"
 truncate -s 16M "$1.img"
 mkfs.vfat -F 16 "$1.img" >/dev/null
-fusefat -o rw+ "$1.img" "$1" >/dev/null
+fusefat -o rw+ "$1.img" "$1" >/dev/null 2>&1
