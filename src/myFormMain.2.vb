@@ -5,7 +5,7 @@ Partial Public Class myFormMain
 
     '*変数宣言
     'フォルダ
-    Private myCountLimit As Integer     'フォルダ情報取得リトライ回数
+    Private myCountLimit As Integer = 3     'フォルダ情報取得リトライ回数
     Private myMessageTemp As String 'メッセージ一時記憶
 
     ''' <summary>

@@ -5,9 +5,9 @@ Partial Public Class myFormMain
     Inherits System.Windows.Forms.Form
 
 #Region " region 1 "
-    Private myTemporaryFolderName As String
-    Private myTemporaryPre As String
-    Private myTemporaryPre2 As String
+    Private myTemporaryFolderName As String = "\FileSortDE_Temp"
+    Private myTemporaryPre As String = "~FileSortDE_"
+    Private myTemporaryPre2 As String = "~FileSortDE2_"
 
 
 #Region " ソートを実行 "

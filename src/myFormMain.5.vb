@@ -326,7 +326,7 @@ Partial Public Class myFormMain
         Dim [set] As HashSet(Of Integer) = New HashSet(Of Integer)()
 
         While [set].Count < count
-            Dim item = rand.[Next](rangeBegin, rangeEnd)
+            Dim item = rand.[Next](rangeBegin, rangeEnd + 1)
 
             If [set].Add(item) Then
                 Yield item

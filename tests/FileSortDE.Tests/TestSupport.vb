@@ -24,7 +24,8 @@ Friend Module TestSupport
         Try
             Return target.GetType().GetMethod(name, Members).Invoke(target, args)
         Catch ex As TargetInvocationException
-            Throw ex.InnerException
+            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
+            Throw
         End Try
     End Function
 
