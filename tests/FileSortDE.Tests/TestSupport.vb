@@ -77,9 +77,10 @@ Friend Module TestSupport
     End Function
 
     ''' <summary>
-    ''' Runs action, answering each message box it shows with answer; returns their texts.
+    ''' Runs action, answering each message box it shows with answer, and hands the Options dialog
+    ''' to inDialog once it is shown; returns the message boxes' texts.
     ''' </summary>
-    Function Answering(answer As DialogResult, action As Action) As List(Of String)
+    Function Answering(answer As DialogResult, action As Action, Optional inDialog As Action(Of myFormOption) = Nothing) As List(Of String)
         Dim texts As New List(Of String)
         Using timer As New Timer With {.Interval = 100}
             AddHandler timer.Tick,
@@ -88,6 +89,10 @@ Friend Module TestSupport
                         If box.GetType().Name = "MessageBoxForm" AndAlso box.Visible Then
                             texts.Add(CStr(GetMember(box, "msgbox_text")))
                             box.DialogResult = answer
+                        ElseIf inDialog IsNot Nothing AndAlso TypeOf box Is myFormOption AndAlso box.Visible Then
+                            Dim handOver As Action(Of myFormOption) = inDialog
+                            inDialog = Nothing
+                            box.BeginInvoke(handOver, box)
                         End If
                     Next
                 End Sub
