@@ -12,7 +12,7 @@ Public Class MainWindowTests
     End Function
 
     Private Shared Function Tree(form As myFormMain) As TreeView
-        Return DirectCast(GetMember(form, "TreeView1"), TreeView)
+        Return Member(Of TreeView)(form, "TreeView1")
     End Function
 
     Private Shared Sub Raise(control As Object, handler As String, e As EventArgs)
@@ -39,7 +39,7 @@ Public Class MainWindowTests
                     Assert.Equal({"sub"}, folders)
                     Assert.Equal({"sub"}, children)
                 End If
-                Assert.Equal(node.FullPath, DirectCast(GetMember(form, "ToolStripStatusLabel1"), ToolStripStatusLabel).Text)
+                Assert.Equal(node.FullPath, Member(Of ToolStripStatusLabel)(form, "ToolStripStatusLabel1").Text)
             End Using
         Next
     End Sub
@@ -51,7 +51,7 @@ Public Class MainWindowTests
             Dim files As DataGridView = Grid(form, "myDataGridView_File")
             files.Rows(0).Selected = False
             files.Rows(3).Selected = True
-            Dim up As Button = DirectCast(GetMember(form, "myButton_Up"), Button)
+            Dim up As Button = Member(Of Button)(form, "myButton_Up")
             Cursor.Position = up.PointToScreen(New Point(up.Width \ 2, up.Height \ 2))
             Dim boxes = Answering(DialogResult.OK,
                 Sub()
@@ -74,7 +74,7 @@ Public Class MainWindowTests
     Public Sub FoldersTab_DownMovesTheSelectedRowsUntilTheLastRow_RestoreUndoesIt()
         Dim folder As String = NewFatFolder({}, {"a", "b", "c"})
         Using form As myFormMain = Shown(folder)
-            DirectCast(GetMember(form, "myTabControl"), TabControl).SelectedIndex = 1
+            Member(Of TabControl)(form, "myTabControl").SelectedIndex = 1
             Dim folders As DataGridView = Grid(form, "myDataGridView_Folder")
             folders.Rows(0).Selected = True
             folders.Rows(1).Selected = True
@@ -88,7 +88,7 @@ Public Class MainWindowTests
             Assert.Equal({"c", "a", "b"}, Names(folders))
             Assert.Equal({False, True, True}, folders.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Selected).ToArray())
 
-            DirectCast(GetMember(form, "myButton_Restore"), Button).PerformClick()
+            Member(Of Button)(form, "myButton_Restore").PerformClick()
             Assert.Equal({"a", "b", "c"}, Names(folders))
         End Using
     End Sub
@@ -103,12 +103,12 @@ Public Class MainWindowTests
             Dim files As DataGridView = Grid(form, "myDataGridView_File")
             files.Sort(New HeaderClick(files, 5))
             Assert.Equal({"two", "ten", "hundred"}, Names(files))
-            Dim working = DirectCast(GetMember(form, "myFilesInfoSort"), Array).Cast(Of myFormMain.DBfield)
+            Dim working = Member(Of myFormMain.DBfield())(form, "myFilesInfoSort")
             Assert.Equal({"two", "ten", "hundred"}, working.Select(Function(f) f.FileName).ToArray())
 
-            DirectCast(GetMember(form, "myButton_Restore"), Button).PerformClick()
+            Member(Of Button)(form, "myButton_Restore").PerformClick()
             Assert.Equal({"ten", "hundred", "two"}, Names(files))
-            working = DirectCast(GetMember(form, "myFilesInfoSort"), Array).Cast(Of myFormMain.DBfield)
+            working = Member(Of myFormMain.DBfield())(form, "myFilesInfoSort")
             Assert.Equal({"ten", "hundred", "two"}, working.Select(Function(f) f.FileName).ToArray())
         End Using
     End Sub
@@ -172,13 +172,13 @@ Public Class MainWindowTests
     <Fact>
     Public Sub LanguageButtons_RelabelTheWindow()
         Using form As myFormMain = Shown(NewFatFolder({}))
-            Dim sort As Button = DirectCast(GetMember(form, "myButton_Sort"), Button)
-            Dim tabs As TabControl = DirectCast(GetMember(form, "myTabControl"), TabControl)
-            DirectCast(GetMember(form, "RadioButton_Eng"), RadioButton).PerformClick()
+            Dim sort As Button = Member(Of Button)(form, "myButton_Sort")
+            Dim tabs As TabControl = Member(Of TabControl)(form, "myTabControl")
+            Member(Of RadioButton)(form, "RadioButton_Eng").PerformClick()
             Assert.Equal("Sort", sort.Text)
             Assert.Equal("Folders", tabs.TabPages(1).Text)
             Assert.Equal("Size", Grid(form, "myDataGridView_File").Columns(5).HeaderText)
-            DirectCast(GetMember(form, "RadioButton_Jpn"), RadioButton).PerformClick()
+            Member(Of RadioButton)(form, "RadioButton_Jpn").PerformClick()
             Assert.Equal("並べ替え", sort.Text)
             Assert.Equal("フォルダー", tabs.TabPages(1).Text)
         End Using
@@ -190,7 +190,7 @@ Public Class MainWindowTests
             form.WindowState = FormWindowState.Normal
             Dim start As Point = form.Location
             For Each name As String In {"Panel2", "GroupBox_Language"}
-                Dim part As Control = DirectCast(GetMember(form, name), Control)
+                Dim part As Control = Member(Of Control)(form, name)
                 Raise(part, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0))
                 Raise(part, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 30, 25, 0))
             Next

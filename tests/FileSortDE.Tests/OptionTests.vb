@@ -3,14 +3,6 @@ Imports FileSortDE
 
 Public Class OptionTests
 
-    Private Shared Function Field(form As myFormMain, name As String) As Object
-        Return GetMember(form, name)
-    End Function
-
-    Private Shared Function Control(Of T)(form As Form, name As String) As T
-        Return DirectCast(GetMember(form, name), T)
-    End Function
-
     ''' <summary>Reads the settings as the start does, on a window that is not shown.</summary>
     Private Shared Function ReadAtStart() As (Form As myFormMain, Boxes As List(Of String))
         Dim form As New myFormMain()
@@ -23,7 +15,7 @@ Public Class OptionTests
             {"", "False", "False", "200", "100", "1000", "600", "False", "Meiryo UI", "Regular", "10", "250", "0"},
             {"Default_Open_Folder", "Last_Open_Folder_Switch", "Hidden_FilesFolders_Recognize", "Default_Position_x", "Default_Position_y",
              "Default_Size_x", "Default_Size_y", "Default_Size_Full", "Font_Type", "Font_Style", "Font_Size", "TreeView_width", "myLanguageNo"}.
-                Select(Function(name) CStr(Field(form, name))).ToArray())
+                Select(Function(name) CStr(GetMember(form, name))).ToArray())
     End Sub
 
     <Fact>
@@ -56,11 +48,11 @@ Public Class OptionTests
         WriteSettings(Sub(o) o.myOptionItem.Default_Open_Folder = folder)
         Using form As myFormMain = ShownMainForm()
             Dim boxes = Answering(DialogResult.Yes,
-                Sub() Control(Of Button)(form, "myButton_Option").PerformClick(),
+                Sub() Member(Of Button)(form, "myButton_Option").PerformClick(),
                 Sub(dialog)
-                    Control(Of RadioButton)(dialog, "RadioButton_Eng").Checked = True
-                    Control(Of NumericUpDown)(dialog, "NumericUpDown_TreeViewWidth").Value = 320
-                    Control(Of Button)(dialog, "Button_Ok").PerformClick()
+                    Member(Of RadioButton)(dialog, "RadioButton_Eng").Checked = True
+                    Member(Of NumericUpDown)(dialog, "NumericUpDown_TreeViewWidth").Value = 320
+                    Member(Of Button)(dialog, "Button_Ok").PerformClick()
                 End Sub)
             Assert.Equal({"Do you want to save your changes?"}, boxes)
 
@@ -72,8 +64,8 @@ Public Class OptionTests
                 saved.Elements().Select(Function(e) e.Name.LocalName).ToArray())
             Assert.Equal({folder, "320", "1"}, {saved.Element("Default_Open_Folder").Value, saved.Element("TreeView_width").Value, saved.Element("LanguageNo").Value})
 
-            Assert.Equal("Sort", Control(Of Button)(form, "myButton_Sort").Text)
-            Assert.Equal(320, Control(Of SplitContainer)(form, "SplitContainer1").SplitterDistance)
+            Assert.Equal("Sort", Member(Of Button)(form, "myButton_Sort").Text)
+            Assert.Equal(320, Member(Of SplitContainer)(form, "SplitContainer1").SplitterDistance)
             Assert.Equal({"a"}, Names(Grid(form, "myDataGridView_File")))
         End Using
     End Sub
@@ -90,20 +82,20 @@ Public Class OptionTests
         Using form As myFormMain = ShownMainForm()
             Dim shownInDialog As (Width As Decimal, Japanese As Boolean, Folder As String) = Nothing
             Dim boxes = Answering(DialogResult.OK,
-                Sub() Control(Of Button)(form, "myButton_Option").PerformClick(),
+                Sub() Member(Of Button)(form, "myButton_Option").PerformClick(),
                 Sub(dialog)
-                    Control(Of NumericUpDown)(dialog, "NumericUpDown_TreeViewWidth").Value = 350
-                    Control(Of Button)(dialog, "Button_Reset").PerformClick()
-                    shownInDialog = (Control(Of NumericUpDown)(dialog, "NumericUpDown_TreeViewWidth").Value,
-                                     Control(Of RadioButton)(dialog, "RadioButton_Jpn").Checked,
-                                     Control(Of TextBox)(dialog, "myTextBox_DefaultFolder").Text)
-                    Control(Of Button)(dialog, "Button_Cancel").PerformClick()
+                    Member(Of NumericUpDown)(dialog, "NumericUpDown_TreeViewWidth").Value = 350
+                    Member(Of Button)(dialog, "Button_Reset").PerformClick()
+                    shownInDialog = (Member(Of NumericUpDown)(dialog, "NumericUpDown_TreeViewWidth").Value,
+                                     Member(Of RadioButton)(dialog, "RadioButton_Jpn").Checked,
+                                     Member(Of TextBox)(dialog, "myTextBox_DefaultFolder").Text)
+                    Member(Of Button)(dialog, "Button_Cancel").PerformClick()
                 End Sub)
             Assert.Empty(boxes)
             Assert.Equal((250D, True, ""), shownInDialog)
             Assert.Equal(before, File.ReadAllText(SettingsFile()))
-            Assert.Equal(300, Control(Of SplitContainer)(form, "SplitContainer1").SplitterDistance)
-            Assert.Equal("Sort", Control(Of Button)(form, "myButton_Sort").Text)
+            Assert.Equal(300, Member(Of SplitContainer)(form, "SplitContainer1").SplitterDistance)
+            Assert.Equal("Sort", Member(Of Button)(form, "myButton_Sort").Text)
         End Using
     End Sub
 
@@ -116,15 +108,15 @@ Public Class OptionTests
                       End Sub)
         Dim second As String
         Using form As myFormMain = ShownMainForm()
-            Dim tree As TreeView = Control(Of TreeView)(form, "TreeView1")
+            Dim tree As TreeView = Member(Of TreeView)(form, "TreeView1")
             tree.SelectedNode = tree.SelectedNode.Parent.Nodes.Cast(Of TreeNode).Single(Function(n) n.Text = "second")
-            second = CStr(Field(form, "myPlaceSort"))
-            Control(Of Button)(form, "myButton_Exit").PerformClick()
+            second = CStr(GetMember(form, "myPlaceSort"))
+            Member(Of Button)(form, "myButton_Exit").PerformClick()
             Assert.True(form.IsDisposed)
         End Using
         Assert.Equal(second, XDocument.Load(SettingsFile()).Root.Element("Last_Open_Folder").Value)
         Using form As myFormMain = ShownMainForm()
-            Assert.Equal(Path.Combine(root, "second"), Control(Of TreeView)(form, "TreeView1").SelectedNode.FullPath.Replace("\", "/"))
+            Assert.Equal(Path.Combine(root, "second"), Member(Of TreeView)(form, "TreeView1").SelectedNode.FullPath.Replace("\", "/"))
         End Using
     End Sub
 

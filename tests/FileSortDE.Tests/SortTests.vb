@@ -49,7 +49,7 @@ Public Class SortTests
             File.WriteAllText(Path.Combine(folder, name, "in_" & name), name)
         Next
         Using form As myFormMain = Shown(folder)
-            DirectCast(GetMember(form, "myTabControl"), TabControl).SelectedIndex = 1
+            Member(Of TabControl)(form, "myTabControl").SelectedIndex = 1
             Dim folders As DataGridView = Grid(form, "myDataGridView_Folder")
             Dim boxes = Answering(DialogResult.OK,
                 Sub()
@@ -72,7 +72,7 @@ Public Class SortTests
             Answering(DialogResult.OK, Sub() MoveDown(form, Grid(form, "myDataGridView_File"), 1, 1))
             CallMember(form, "myGetFileInfoCheck")
             Assert.True(CBool(CallMember(form, "myFilesSortResultCheck")))
-            Dim check = DirectCast(GetMember(form, "myFilesInfoCheck"), myFormMain.DBfield())
+            Dim check = Member(Of myFormMain.DBfield())(form, "myFilesInfoCheck")
             Assert.Equal({True, False, False, True}, check.Select(Function(f) f.SortResult).ToArray())
         End Using
     End Sub
@@ -114,7 +114,7 @@ Public Class SortTests
             Dim boxes = Answering(DialogResult.OK,
                 Sub()
                     MoveDown(form, files, 0, 1)
-                    DirectCast(GetMember(form, "myButton_Sort"), Button).PerformClick()
+                    Member(Of Button)(form, "myButton_Sort").PerformClick()
                 End Sub)
             Assert.Single(boxes)
             Assert.Contains("並べ替えは出来ません", boxes(0))

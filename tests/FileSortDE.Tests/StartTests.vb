@@ -8,7 +8,7 @@ Public Class StartTests
         WriteSettings(Sub(o) o.myOptionItem.Default_Open_Folder = folder)
 
         Using form As myFormMain = ShownMainForm()
-            Dim tree As TreeView = DirectCast(GetMember(form, "TreeView1"), TreeView)
+            Dim tree As TreeView = Member(Of TreeView)(form, "TreeView1")
             Assert.Equal(folder, tree.SelectedNode.FullPath.Replace("\", "/"))
             Assert.Equal({"c.mp3", "a.mp3", "b.mp3"}, Names(Grid(form, "myDataGridView_File")))
             Assert.Equal({"sub1"}, Names(Grid(form, "myDataGridView_Folder")))

@@ -16,9 +16,9 @@ Friend Module TestSupport
         Return target.GetType().GetProperty(name, Members).GetValue(target)
     End Function
 
-    Sub SetMember(target As Object, name As String, value As Object)
-        target.GetType().GetField(name, Members).SetValue(target, value)
-    End Sub
+    Function Member(Of T)(target As Object, name As String) As T
+        Return DirectCast(GetMember(target, name), T)
+    End Function
 
     Function CallMember(target As Object, name As String, ParamArray args() As Object) As Object
         Try
@@ -30,7 +30,7 @@ Friend Module TestSupport
     End Function
 
     Function Grid(form As myFormMain, name As String) As DataGridView
-        Return DirectCast(GetMember(form, name), DataGridView)
+        Return Member(Of DataGridView)(form, name)
     End Function
 
     ''' <summary>Column 2 (the name) of every row, in the grid's order.</summary>
