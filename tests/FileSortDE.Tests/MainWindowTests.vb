@@ -3,14 +3,6 @@ Imports FileSortDE
 
 Public Class MainWindowTests
 
-    Private Shared Function Shown(folder As String, Optional hidden As Boolean = False) As myFormMain
-        WriteSettings(Sub(o)
-                          o.myOptionItem.Default_Open_Folder = folder
-                          o.myOptionItem.Hidden_FilesFolders_Recognize = hidden
-                      End Sub)
-        Return ShownMainForm()
-    End Function
-
     Private Shared Function Tree(form As myFormMain) As TreeView
         Return Member(Of TreeView)(form, "TreeView1")
     End Function
@@ -24,7 +16,7 @@ Public Class MainWindowTests
     Public Sub Browse_ListsFilesAndSubfolders_HiddenOnlyWithTheSetting()
         Dim folder As String = NewFatFolder({"b.mp3", ".h.mp3"}, {"sub", ".hid"})
         For Each hidden As Boolean In {False, True}
-            Using form As myFormMain = Shown(folder, hidden)
+            Using form As myFormMain = ShownAt(folder, hidden)
                 Dim node As TreeNode = Tree(form).SelectedNode
                 node.Expand()
                 Dim children As String() = node.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray()
@@ -47,7 +39,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub UpButton_HeldDown_RepeatsAfterAPauseAndStopsAtTheFirstRow()
         Dim folder As String = NewFatFolder({"a", "b", "c", "d"})
-        Using form As myFormMain = Shown(folder)
+        Using form As myFormMain = ShownAt(folder)
             Dim files As DataGridView = Grid(form, "myDataGridView_File")
             files.Rows(0).Selected = False
             files.Rows(3).Selected = True
@@ -73,7 +65,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub FoldersTab_DownMovesTheSelectedRowsUntilTheLastRow_RestoreUndoesIt()
         Dim folder As String = NewFatFolder({}, {"a", "b", "c"})
-        Using form As myFormMain = Shown(folder)
+        Using form As myFormMain = ShownAt(folder)
             Member(Of TabControl)(form, "myTabControl").SelectedIndex = 1
             Dim folders As DataGridView = Grid(form, "myDataGridView_Folder")
             folders.Rows(0).Selected = True
@@ -99,7 +91,7 @@ Public Class MainWindowTests
         For Each entry In {("ten", 10), ("hundred", 100), ("two", 2)}
             File.WriteAllBytes(Path.Combine(folder, entry.Item1), New Byte(entry.Item2 * 1024 - 1) {})
         Next
-        Using form As myFormMain = Shown(folder)
+        Using form As myFormMain = ShownAt(folder)
             Dim files As DataGridView = Grid(form, "myDataGridView_File")
             files.Sort(New HeaderClick(files, 5))
             Assert.Equal({"two", "ten", "hundred"}, Names(files))
@@ -171,7 +163,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub LanguageButtons_RelabelTheWindow()
-        Using form As myFormMain = Shown(NewFatFolder({}))
+        Using form As myFormMain = ShownAt(NewFatFolder({}))
             Dim sort As Button = Member(Of Button)(form, "myButton_Sort")
             Dim tabs As TabControl = Member(Of TabControl)(form, "myTabControl")
             Member(Of RadioButton)(form, "RadioButton_Eng").PerformClick()
@@ -186,7 +178,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub Drag_MovesTheWindowByTheOffsetFromTheMouseDownPoint()
-        Using form As myFormMain = Shown(NewFatFolder({}))
+        Using form As myFormMain = ShownAt(NewFatFolder({}))
             form.WindowState = FormWindowState.Normal
             Dim start As Point = form.Location
             For Each name As String In {"Panel2", "GroupBox_Language"}
@@ -201,7 +193,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub DeviceChange_RebuildsTheDriveTreeAndKeepsTheFolderSelected()
         Dim folder As String = NewFatFolder({"a"})
-        Using form As myFormMain = Shown(folder)
+        Using form As myFormMain = ShownAt(folder)
             Dim before As TreeNode = Tree(form).Nodes(0)
             Dim volume As New myFormMain.DEV_BROADCAST_VOLUME With {.dbcv_devicetype = 2, .dbcv_unitmask = &H10}
             volume.dbcv_size = CUInt(Marshal.SizeOf(volume))

@@ -45,8 +45,7 @@ Public Class OptionTests
     <Fact>
     Public Sub OptionsOk_AfterAChange_WritesEveryElementAndTheWindowAppliesIt()
         Dim folder As String = NewFatFolder({"a"})
-        WriteSettings(Sub(o) o.myOptionItem.Default_Open_Folder = folder)
-        Using form As myFormMain = ShownMainForm()
+        Using form As myFormMain = ShownAt(folder)
             Dim boxes = Answering(DialogResult.Yes,
                 Sub() Member(Of Button)(form, "myButton_Option").PerformClick(),
                 Sub(dialog)

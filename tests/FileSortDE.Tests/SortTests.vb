@@ -2,11 +2,6 @@ Imports FileSortDE
 
 Public Class SortTests
 
-    Private Shared Function Shown(folder As String) As myFormMain
-        WriteSettings(Sub(o) o.myOptionItem.Default_Open_Folder = folder)
-        Return ShownMainForm()
-    End Function
-
     ''' <summary>Selects the row and moves it down with the form's own move, times over.</summary>
     Private Shared Sub MoveDown(form As myFormMain, grid As DataGridView, row As Integer, times As Integer)
         grid.ClearSelection()
@@ -23,7 +18,7 @@ Public Class SortTests
         For Each name As String In OnDisk(folder)
             File.SetLastWriteTime(Path.Combine(folder, name), written.AddDays(Asc(name(0))))
         Next
-        Using form As myFormMain = Shown(folder)
+        Using form As myFormMain = ShownAt(folder)
             Dim files As DataGridView = Grid(form, "myDataGridView_File")
             Dim boxes = Answering(DialogResult.OK,
                 Sub()
@@ -48,7 +43,7 @@ Public Class SortTests
         For Each name As String In {"z", "y", "x"}
             File.WriteAllText(Path.Combine(folder, name, "in_" & name), name)
         Next
-        Using form As myFormMain = Shown(folder)
+        Using form As myFormMain = ShownAt(folder)
             Member(Of TabControl)(form, "myTabControl").SelectedIndex = 1
             Dim folders As DataGridView = Grid(form, "myDataGridView_Folder")
             Dim boxes = Answering(DialogResult.OK,
@@ -68,7 +63,7 @@ Public Class SortTests
     <Fact>
     Public Sub ResultCheck_FlagsTheEntriesOutOfPlace()
         Dim folder As String = NewFatFolder({"a", "b", "c", "d"})
-        Using form As myFormMain = Shown(folder)
+        Using form As myFormMain = ShownAt(folder)
             Answering(DialogResult.OK, Sub() MoveDown(form, Grid(form, "myDataGridView_File"), 1, 1))
             CallMember(form, "myGetFileInfoCheck")
             Assert.True(CBool(CallMember(form, "myFilesSortResultCheck")))
@@ -80,7 +75,7 @@ Public Class SortTests
     <Fact>
     Public Sub RandomPass_EndsAndBringsEveryEntryBack()
         Dim folder As String = NewFatFolder({"a", "b", "c", "d"})
-        Using form As myFormMain = Shown(folder)
+        Using form As myFormMain = ShownAt(folder)
             Dim draw = Task.Run(Function() form.GetUniqRandomNumbersEasy(0, 3, 4).ToList())
             Assert.True(draw.Wait(5000), "drawing four distinct numbers from 0 to 3 did not end")
             Assert.Equal({0, 1, 2, 3}, draw.Result.OrderBy(Function(n) n).ToArray())
@@ -98,7 +93,7 @@ Public Class SortTests
     <Fact>
     Public Sub Sort_UnchangedOrder_SaysNotSortedAndMovesNothing()
         Dim folder As String = NewFatFolder({"b", "a"})
-        Using form As myFormMain = Shown(folder)
+        Using form As myFormMain = ShownAt(folder)
             Dim boxes = Answering(DialogResult.OK, Sub() CallMember(form, "mySortFile"))
             Assert.Equal({"並べ替えしていません。"}, boxes)
             Assert.Equal({"b", "a"}, OnDisk(folder))
@@ -109,7 +104,7 @@ Public Class SortTests
     <Fact>
     Public Sub SortButton_RefusesADriveThatIsNotFat()
         Dim folder As String = NewFatFolder({"b", "a"})
-        Using form As myFormMain = Shown(folder)
+        Using form As myFormMain = ShownAt(folder)
             Dim files As DataGridView = Grid(form, "myDataGridView_File")
             Dim boxes = Answering(DialogResult.OK,
                 Sub()

@@ -110,4 +110,13 @@ Friend Module TestSupport
         Return form
     End Function
 
+    ''' <summary>The main window shown with folder as its default folder in the settings.</summary>
+    Function ShownAt(folder As String, Optional hidden As Boolean = False) As myFormMain
+        WriteSettings(Sub(o)
+                          o.myOptionItem.Default_Open_Folder = folder
+                          o.myOptionItem.Hidden_FilesFolders_Recognize = hidden
+                      End Sub)
+        Return ShownMainForm()
+    End Function
+
 End Module
