@@ -110,9 +110,10 @@ Partial Public Class myFormMain
         'myRootPath: 最初の"\"をチェック
         Dim myDrivePath As String = System.IO.Path.GetPathRoot(myString)
 
-        ' The drive's name without its backslash, "C:\" to "C:" (a mount point such as "/mnt/fat"
-        ' stays as it is), to match the node text built in myTreeView_Root_Initialize.
-        myFolderPath = New System.IO.DriveInfo(myString).Name.Replace("\", "")
+        ' The drive's name without its trailing separator, "C:\" to "C:" and "/" to "" (a mount
+        ' point such as "/mnt/fat" stays as it is), to match the node text built in
+        ' myTreeView_Root_Initialize.
+        myFolderPath = New System.IO.DriveInfo(myString).Name.Replace("\", "").TrimEnd("/"c)
 
 
         Dim i As Integer
@@ -186,7 +187,7 @@ Partial Public Class myFormMain
         For Each myDriveInfo As System.IO.DriveInfo In System.IO.DriveInfo.GetDrives()
 
             If myDriveInfo.IsReady Then
-                myNode = New TreeNode(myDriveInfo.Name.Replace("\", ""))
+                myNode = New TreeNode(myDriveInfo.Name.Replace("\", "").TrimEnd("/"c))
                 TreeView1.Nodes.Add(myNode)
 
                 ' Blue marks the formats myButton_Sort_Click accepts, so the two lists must stay

@@ -19,11 +19,17 @@ Public Class OptionTests
     End Sub
 
     <Fact>
-    Public Sub Start_WithoutTheSettingsFile_SaysSoAndUsesTheDefaults()
+    Public Sub Start_WithoutTheSettingsFile_SaysSoAndOpensTheProgramsFolderWithTheDefaults()
         File.Delete(SettingsFile())
-        Dim start = ReadAtStart()
-        Assert.Equal({"FileSortDE_Setting.xmlを読み込めませんでした。" & vbCrLf & "[設定]ボタンを押して作成してください。"}, start.Boxes)
-        AssertDefaults(start.Form)
+        Dim form As myFormMain = Nothing
+        Dim boxes = Answering(DialogResult.OK, Sub() form = ShownMainForm())
+        Using form
+            Assert.Equal({"FileSortDE_Setting.xmlを読み込めませんでした。" & vbCrLf & "[設定]ボタンを押して作成してください。"}, boxes)
+            AssertDefaults(form)
+            Dim programFolder As String = Path.GetDirectoryName(SettingsFile())
+            Assert.Equal(programFolder, Member(Of TreeView)(form, "TreeView1").SelectedNode.FullPath.Replace("\", "/"))
+            Assert.Contains("FileSortDE.exe", Names(Grid(form, "myDataGridView_File")))
+        End Using
     End Sub
 
     <Fact>
