@@ -3,13 +3,6 @@ Imports FileSortDE
 
 Public Class OptionTests
 
-    ''' <summary>Reads the settings as the start does, on a window that is not shown.</summary>
-    Private Shared Function ReadAtStart() As (Form As myFormMain, Boxes As List(Of String))
-        Dim form As New myFormMain()
-        Dim boxes = Answering(DialogResult.OK, Sub() CallMember(form, "myReadXmlValue"))
-        Return (form, boxes)
-    End Function
-
     Private Shared Sub AssertDefaults(form As myFormMain)
         Assert.Equal(
             {"", "False", "False", "200", "100", "1000", "600", "False", "Meiryo UI", "Regular", "10", "250", "0"},
@@ -42,9 +35,10 @@ Public Class OptionTests
             Dim xml As XDocument = XDocument.Load(SettingsFile())
             xml.Root.Element(bad.Item1).Value = bad.Item2
             xml.Save(SettingsFile())
-            Dim start = ReadAtStart()
-            Assert.Equal({"FileSortDE_Setting.xmlを読み込めませんでした。" & vbCrLf & "[設定]ボタンを押して作成してください。"}, start.Boxes)
-            AssertDefaults(start.Form)
+            Dim form As New myFormMain()
+            Dim boxes = Answering(DialogResult.OK, Sub() CallMember(form, "myReadXmlValue"))
+            Assert.Equal({"FileSortDE_Setting.xmlを読み込めませんでした。" & vbCrLf & "[設定]ボタンを押して作成してください。"}, boxes)
+            AssertDefaults(form)
         Next
     End Sub
 
