@@ -889,7 +889,7 @@ Partial Public Class myFormMain
     End Sub
     Private Sub myButton_Sort_Click(sender As Object, e As EventArgs) Handles myButton_Sort.Click
         'drive process  ドライブ処理
-        Dim di As New System.IO.DriveInfo(myPlaceSort.Substring(0, 1))
+        Dim di As New System.IO.DriveInfo(System.IO.Path.GetPathRoot(myPlaceSort))
 
         ' Same format list as the blue drive nodes in myTreeView_Root_Initialize.
         If di.DriveFormat = "FAT12" _

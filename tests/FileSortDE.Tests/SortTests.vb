@@ -103,7 +103,12 @@ Public Class SortTests
 
     <Fact>
     Public Sub SortButton_RefusesADriveThatIsNotFat()
-        Dim folder As String = NewFatFolder({"b", "a"})
+        ' A folder beside the stand-in's mount point, on the "/" drive.
+        Dim folder As String = Path.Combine(Path.GetDirectoryName(Environment.GetEnvironmentVariable("FILESORTDE_FAT")), "notfat")
+        Directory.CreateDirectory(folder)
+        File.WriteAllText(Path.Combine(folder, "b"), "b")
+        File.WriteAllText(Path.Combine(folder, "a"), "a")
+        Dim before As String() = OnDisk(folder)
         Using form As myFormMain = ShownAt(folder)
             Dim files As DataGridView = Grid(form, "myDataGridView_File")
             Dim boxes = Answering(DialogResult.OK,
@@ -113,8 +118,8 @@ Public Class SortTests
                 End Sub)
             Assert.Single(boxes)
             Assert.Contains("並べ替えは出来ません", boxes(0))
-            Assert.Equal({"b", "a"}, OnDisk(folder))
-            Assert.Equal({"b", "a"}, Names(files))
+            Assert.Equal(before, OnDisk(folder))
+            Assert.Equal(before, Names(files))
         End Using
     End Sub
 
