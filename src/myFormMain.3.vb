@@ -137,8 +137,9 @@ Partial Public Class myFormMain
 
             End If
 
-            Me.ToolStripProgressBar1.Value = CInt((i / myFilesInfoSort.Length) * 100) + 1
-            Me.ToolStripProgressBar1.Value = CInt((i / myFilesInfoSort.Length) * 100)
+            ' The step is 99 wide, so the last one plus one stays within the bar's maximum of 100.
+            Me.ToolStripProgressBar1.Value = CInt((i / myFilesInfoSort.Length) * 99) + 1
+            Me.ToolStripProgressBar1.Value = CInt((i / myFilesInfoSort.Length) * 99)
             Application.DoEvents()
 
         Next
@@ -187,8 +188,8 @@ Partial Public Class myFormMain
                 System.IO.File.SetAttributes(myPlaceSort & "\" & myFilesInfoSort(i).FileName, myAttribute Or FileAttributes.ReadOnly)
             End If
 
-            Me.ToolStripProgressBar1.Value = CInt((i / myFilesInfoSort.Length) * 100) + 1
-            Me.ToolStripProgressBar1.Value = CInt((i / myFilesInfoSort.Length) * 100)
+            Me.ToolStripProgressBar1.Value = CInt((i / myFilesInfoSort.Length) * 99) + 1
+            Me.ToolStripProgressBar1.Value = CInt((i / myFilesInfoSort.Length) * 99)
             Application.DoEvents()
 
         Next
@@ -274,8 +275,8 @@ Partial Public Class myFormMain
             System.IO.Directory.SetLastWriteTime(myPlaceSort & "\" & myFolderInfoSort(i).FolderName, myFolderInfoSort(i).DateTime_LW)
             System.IO.Directory.SetLastAccessTime(myPlaceSort & "\" & myFolderInfoSort(i).FolderName, myFolderInfoSort(i).DateTime_LA)
 
-            Me.ToolStripProgressBar1.Value = CInt((i / myFolderInfoSort.Length) * 100) + 1
-            Me.ToolStripProgressBar1.Value = CInt((i / myFolderInfoSort.Length) * 100)
+            Me.ToolStripProgressBar1.Value = CInt((i / myFolderInfoSort.Length) * 99) + 1
+            Me.ToolStripProgressBar1.Value = CInt((i / myFolderInfoSort.Length) * 99)
 
             Application.DoEvents()
 

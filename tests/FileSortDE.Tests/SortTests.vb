@@ -91,6 +91,23 @@ Public Class SortTests
     End Sub
 
     <Fact>
+    Public Sub RenameAndCopyPasses_OnMoreThan200Entries_RunToTheirEnd()
+        Dim files As String() = Enumerable.Range(0, 201).Select(Function(n) "f" & n.ToString("000")).ToArray()
+        Dim folders As String() = files.Select(Function(n) "d" & n).ToArray()
+        Dim folder As String = NewFatFolder(files, folders)
+        Using form As myFormMain = ShownAt(folder)
+            Dim temp As String = CStr(CallMember(form, "myCreate_myTempFolder", GetMember(form, "myPlaceSort")))
+            CallMember(form, "mySortFileSub_Rename", temp)
+            CallMember(form, "mySortFileSub_Copy", temp)
+            CallMember(form, "mySortFolderSub_Rename", temp)
+            Assert.Empty(Directory.GetFileSystemEntries(temp))
+            CallMember(form, "myDelete_myTempFolder", temp)
+            Assert.Equal(files, OnDisk(folder).OrderBy(Function(n) n).ToArray())
+            Assert.Equal(folders, OnDisk(folder, folders:=True).OrderBy(Function(n) n).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Sort_UnchangedOrder_SaysNotSortedAndMovesNothing()
         Dim folder As String = NewFatFolder({"b", "a"})
         Using form As myFormMain = ShownAt(folder)
