@@ -141,9 +141,9 @@ Partial Public Class myFormMain
     ''' <param name="e">イベント データが含まれる EventArgs。</param>
     Private Sub myFile_Folder_Info(sender As Object, e As EventArgs)
         Dim resultAll As String = ""
-        ' There are 100 slots, indexes 0 to 99, filled one per grid row.
-        Dim resultFile(99) As String
-        Dim resultFolder(99) As String
+        ' One slot per grid row.
+        Dim resultFile(myDataGridView_File.RowCount - 1) As String
+        Dim resultFolder(myDataGridView_Folder.RowCount - 1) As String
         Dim result As DialogResult
 
         '情報メッセージの出力
