@@ -29,7 +29,7 @@ Partial Public Class myFormMain
         ' 10 visible rows, the first displayed row becomes 21, so rows 21 to 30 show.
         If myPosition Then
             ' top
-            If myLine > myFileMaxValue Then
+            If myLine >= myFileMaxValue Then
                 myResearchDataGridView.FirstDisplayedScrollingRowIndex = myFileMaxValue - 1
             Else
                 myResearchDataGridView.FirstDisplayedScrollingRowIndex = myLine
