@@ -438,8 +438,8 @@ Partial Public Class myFormMain
 
     End Sub
     Private Sub myOption()
-        ' Any exception from the dialog or from applying options is swallowed, and the form is
-        ' still closed and disposed below.
+        ' An exception from the dialog or from applying options is shown, and the form is still
+        ' closed and disposed below.
         Try
             myFormOption.ShowDialog(Me)
 
@@ -453,7 +453,7 @@ Partial Public Class myFormMain
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.GetType().ToString() + vbCrLf + ex.Message, "処理結果/Processing result")
         End Try
 
         myFormOption.Close()
