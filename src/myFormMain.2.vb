@@ -189,10 +189,12 @@ Partial Public Class myFormMain
 
         '位置、サイズ上書き
         Me.Left = Default_Position_x
-        ' The clamp below uses the form's size before Default_Size_x/y are applied. Only the right
+        ' The size from the settings is set before the clamp below, which uses it. Only the right
         ' and bottom edges are pulled back. Example: screen 1920 wide, Width 800, Left 1500 gives
         ' Left = 1120.
         Me.Top = Default_Position_y
+        Me.Width = Default_Size_x
+        Me.Height = Default_Size_y
         Dim myScreen As Screen
         myScreen = Screen.FromControl(Me)
         Dim screenWidth As Integer = myScreen.Bounds.Width
@@ -204,8 +206,6 @@ Partial Public Class myFormMain
         If Me.Top + Me.Height > screenHeight Then
             Me.Top = screenHeight - Me.Height
         End If
-        Me.Width = Default_Size_x
-        Me.Height = Default_Size_y
         '最大化
         If Default_Size_Full = True Then
             '最大化
@@ -289,6 +289,8 @@ Partial Public Class myFormMain
         '位置、サイズ上書き
         Me.Left = Default_Position_x
         Me.Top = Default_Position_y
+        Me.Width = Default_Size_x
+        Me.Height = Default_Size_y
         Dim myScreen As Screen
         myScreen = Screen.FromControl(Me)
         Dim screenWidth As Integer = myScreen.Bounds.Width
@@ -300,8 +302,6 @@ Partial Public Class myFormMain
         If Me.Top + Me.Height > screenHeight Then
             Me.Top = screenHeight - Me.Height
         End If
-        Me.Width = Default_Size_x
-        Me.Height = Default_Size_y
         '最大化
         If Default_Size_Full = True Then
             '最大化
