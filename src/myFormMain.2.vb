@@ -598,7 +598,7 @@ Partial Public Class myFormMain
                 myDelete_myTempFolder(myTempFolder)
             Catch ex As System.Exception
                 MessageBox.Show(ex.GetType().ToString() + vbCrLf + ex.Message, "処理結果/Processing result")
-                myFileData_Get()
+                myFolderData_Get()
                 Exit Sub
             End Try
             Try
