@@ -14,37 +14,37 @@ Partial Public Class myFormMain
     Private Sub myDataGridView_DisplayArea_Set(myResearchDataGridView As DataGridView,
             myLine As Integer, myPosition As Boolean)
         ' myPosition    True = Top, False = Bottom
-        Dim myFileMaxValue As Integer = 0
-        Dim myhisyou As Integer = 0
+        Dim myRowCount As Integer = 0
+        Dim myVisibleRowCount As Integer = 0
 
         ' A Nothing argument fails the TypeOf test, so the method returns without changes.
         If Not TypeOf myResearchDataGridView Is DataGridView Then Exit Sub
-        myFileMaxValue = myResearchDataGridView.Rows.Count
+        myRowCount = myResearchDataGridView.Rows.Count
         ' Rows that fit in the view are the difference of the two values from
         ' myDataGridView_DisplayArea_Get plus one. For example, 14 and 5 give 10.
-        myhisyou = myDataGridView_DisplayArea_Get(myResearchDataGridView, False) _
+        myVisibleRowCount = myDataGridView_DisplayArea_Get(myResearchDataGridView, False) _
         - myDataGridView_DisplayArea_Get(myResearchDataGridView, True) _
         + 1
         ' True puts myLine at the top of the view. False puts it at the bottom: with myLine 30 and
         ' 10 visible rows, the first displayed row becomes 21, so rows 21 to 30 show.
         If myPosition Then
             ' top
-            If myLine >= myFileMaxValue Then
-                myResearchDataGridView.FirstDisplayedScrollingRowIndex = myFileMaxValue - 1
+            If myLine >= myRowCount Then
+                myResearchDataGridView.FirstDisplayedScrollingRowIndex = myRowCount - 1
             Else
                 myResearchDataGridView.FirstDisplayedScrollingRowIndex = myLine
             End If
         Else
             ' bottom
-            If myLine > myFileMaxValue Then
-                myResearchDataGridView.FirstDisplayedScrollingRowIndex = myFileMaxValue - 1
-            ElseIf myLine < myhisyou Then
+            If myLine > myRowCount Then
+                myResearchDataGridView.FirstDisplayedScrollingRowIndex = myRowCount - 1
+            ElseIf myLine < myVisibleRowCount Then
                 ' When myLine lies within the first screenful, scrolling to row 0 already shows
                 ' it.
                 myResearchDataGridView.FirstDisplayedScrollingRowIndex = 0
             Else
                 ' Backward scrollbar
-                myResearchDataGridView.FirstDisplayedScrollingRowIndex = myLine - myhisyou + 1
+                myResearchDataGridView.FirstDisplayedScrollingRowIndex = myLine - myVisibleRowCount + 1
             End If
         End If
     End Sub
@@ -494,7 +494,7 @@ Partial Public Class myFormMain
         Handles myDataGridView_Folder.MouseMove, myDataGridView_Folder.MouseHover
         myDataGridView_Folder.Select()
     End Sub
-    Private Sub myListBox_MouseLeave(sender As Object, e As EventArgs) _
+    Private Sub myDataGridView_MouseLeave(sender As Object, e As EventArgs) _
         Handles myDataGridView_File.MouseLeave, myDataGridView_Folder.MouseLeave
         Me.ActiveControl = Nothing
     End Sub
@@ -524,7 +524,7 @@ Partial Public Class myFormMain
 #End Region
 
 #Region "myFile_check"
-    Private Sub myDataGridView_File_check(sender As Object, e As EventArgs) Handles myDataGridView_File.Sorted, myDataGridView_Folder.Sorted
+    Private Sub myDataGridView_Sorted(sender As Object, e As EventArgs) Handles myDataGridView_File.Sorted, myDataGridView_Folder.Sorted
         myDataGridView_Header_Sort()
     End Sub
     Private Sub myDataGridView_File_SortNumber(sender As Object,
@@ -555,7 +555,7 @@ Partial Public Class myFormMain
         End If
     End Sub
 
-    Private Sub myDataGridView_File_ColumnHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles myDataGridView_File.ColumnHeaderMouseClick, myDataGridView_Folder.ColumnHeaderMouseClick
+    Private Sub myDataGridView_ColumnHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles myDataGridView_File.ColumnHeaderMouseClick, myDataGridView_Folder.ColumnHeaderMouseClick
         ' Check the number of data file data
         ' データファイルデータ数のチェック
         Select Case myTabControl.SelectedIndex

@@ -364,7 +364,7 @@ Partial Public Class myFormMain
     ''' The first move happens at once. The wait that follows lets the user release the button
     ''' before auto-repeat starts.
     ''' </summary>
-    Private Sub myBUtton_Up_MouseDown(sender As Object, e As System.EventArgs) Handles myButton_Up.MouseDown
+    Private Sub myButton_Up_MouseDown(sender As Object, e As System.EventArgs) Handles myButton_Up.MouseDown
         Dim Break As Boolean = False
 
         ' myTimerContinue stays True from the first move until MouseUp. A press that arrives while
@@ -388,7 +388,7 @@ Partial Public Class myFormMain
 
     End Sub
 
-    Private Sub myBUtton_Down_MouseDown(sender As Object, e As System.EventArgs) Handles myButton_Down.MouseDown
+    Private Sub myButton_Down_MouseDown(sender As Object, e As System.EventArgs) Handles myButton_Down.MouseDown
         Dim Break As Boolean = False
 
         If Break = False And myTimerContinue = False And myControlMouseOn(myButton_Down) = True Then

@@ -629,7 +629,7 @@ Public Class myFormOption
   ''' closes as OK.
   ''' </summary>
   Private Sub myButtonOk_Click(sender As Object, e As EventArgs) Handles Button_Ok.Click
-    Dim DSL_myReturn As DialogResult
+    Dim myReturn As DialogResult
 
     myFormOption_Get()
 
@@ -641,8 +641,8 @@ Public Class myFormOption
     End Select
     Try
       If myFormChangeCheck() = True Then
-        DSL_myReturn = MessageBox.Show(myMessageTemp, "", MessageBoxButtons.YesNo)
-        If DSL_myReturn = DialogResult.Yes Then
+        myReturn = MessageBox.Show(myMessageTemp, "", MessageBoxButtons.YesNo)
+        If myReturn = DialogResult.Yes Then
           myXmlWriteSetting()
           Me.DialogResult = DialogResult.OK
         Else
