@@ -796,17 +796,16 @@ Partial Public Class myFormMain
                 Dim s As String
                 dbv1 = DirectCast(Marshal.PtrToStructure(m.LParam, GetType(DEV_BROADCAST_VOLUME)), DEV_BROADCAST_VOLUME)
 
-                ' 2 is the volume device type, so dbcv_unitmask holds drive-letter bits.
-                If dbv1.dbcv_devicetype = 2 Then  ' Start Volume Content デバイスがボリュームの内容
+                ' For a volume, dbcv_unitmask holds drive-letter bits.
+                If dbv1.dbcv_devicetype = DBT_DEVICETYPE.DBT_DEVICETYPE_VOLUME Then  ' Start Volume Content デバイスがボリュームの内容
 
                     s = "" ' Drive name  ドライブ名
                     s = getDriveString(CInt(dbv1.dbcv_unitmask))
-                    ' &H8000 is device arrival and &H8004 is removal complete.
                     Select Case m.WParam.ToInt32()   ' message division メッセージ区分   
 
-                        Case &H8000  ' Device arrival デバイス接続 
+                        Case DBT.DBT_DEVICEARRIVAL  ' Device arrival デバイス接続 
 
-                        Case &H8004  ' Device removal デバイス取り外し 
+                        Case DBT.DBT_DEVICEREMOVECOMPLETE  ' Device removal デバイス取り外し 
                         Case Else
 
                     End Select

@@ -85,10 +85,9 @@ Public Class myFormOption
     NumericUpDown_SizeX.Maximum = displayX
     NumericUpDown_SizeY.Minimum = 400
     NumericUpDown_SizeY.Maximum = displayY
-    ' Must stay equal to TreeViewFontSize_Minimum and TreeViewFontSize_Maximum, which bound the
-    ' font dialog, so a size picked there always fits this control.
-    NumericUpDown_TreeViewFontSize.Minimum = 8
-    NumericUpDown_TreeViewFontSize.Maximum = 24
+    ' The same bounds as the font dialog's, so a size picked there always fits this control.
+    NumericUpDown_TreeViewFontSize.Minimum = TreeViewFontSize_Minimum
+    NumericUpDown_TreeViewFontSize.Maximum = TreeViewFontSize_Maximum
     NumericUpDown_TreeViewWidth.Minimum = 100
     NumericUpDown_TreeViewWidth.Maximum = 400
   End Sub
