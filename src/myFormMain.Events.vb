@@ -273,9 +273,8 @@ Partial Public Class myFormMain
             myTreeDisp = Last_Open_Folder
             ' Default Patch
         ElseIf Not myCheckExistFolder(Default_Open_Folder) = "" Then
-            Dim b As String = Default_Open_Folder.Substring(0, 1).ToUpperInvariant() &
+            myTreeDisp = Default_Open_Folder.Substring(0, 1).ToUpperInvariant() &
             Default_Open_Folder.Substring(1, Default_Open_Folder.Length - 1)
-            myTreeDisp = b
         Else
             ' Exe Patch
             myTreeDisp = My.Application.Info.DirectoryPath

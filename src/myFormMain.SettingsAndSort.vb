@@ -119,17 +119,17 @@ Partial Public Class myFormMain
         myMessageTemp = "No.1" & vbCrLf _
             & "Default_Open_Folder = " & Default_Open_Folder & vbCrLf _
             & "Last_Open_Folder = " & Last_Open_Folder & vbCrLf _
-            & "Last_Open_Folder_Switch = " & CStr(Last_Open_Folder_Switch) & vbCrLf _
-            & "Hidden_FilesFolders_Recognize = " & CStr(Hidden_FilesFolders_Recognize) & vbCrLf _
-            & "Default_Position_x = " & CStr(Default_Position_x) & vbCrLf _
-            & "Default_Position_y = " & CStr(Default_Position_y) & vbCrLf _
-            & "Default_Size_x = " & CStr(Default_Size_x) & vbCrLf _
-            & "Default_Size_y = " & CStr(Default_Size_y) & vbCrLf _
-            & "Default_Size_Full = " & CStr(Default_Size_Full) & vbCrLf _
+            & "Last_Open_Folder_Switch = " & Last_Open_Folder_Switch & vbCrLf _
+            & "Hidden_FilesFolders_Recognize = " & Hidden_FilesFolders_Recognize & vbCrLf _
+            & "Default_Position_x = " & Default_Position_x & vbCrLf _
+            & "Default_Position_y = " & Default_Position_y & vbCrLf _
+            & "Default_Size_x = " & Default_Size_x & vbCrLf _
+            & "Default_Size_y = " & Default_Size_y & vbCrLf _
+            & "Default_Size_Full = " & Default_Size_Full & vbCrLf _
             & "Font_Type = " & Font_Type & vbCrLf _
-            & "Font_Size = " & CStr(Font_Size) & vbCrLf _
-            & "TreeView_width = " & CStr(TreeView_width) & vbCrLf _
-            & "myLanguageNo = " & CStr(myLanguageNo)
+            & "Font_Size = " & Font_Size & vbCrLf _
+            & "TreeView_width = " & TreeView_width & vbCrLf _
+            & "myLanguageNo = " & myLanguageNo
     End Sub
 
     ''' <summary>
@@ -165,17 +165,17 @@ Partial Public Class myFormMain
         myMessageTemp = "No.1" & vbCrLf _
             & "Default_Open_Folder = " & Default_Open_Folder & vbCrLf _
             & "Last_Open_Folder = " & Last_Open_Folder & vbCrLf _
-            & "Last_Open_Folder_Switch = " & CStr(Last_Open_Folder_Switch) & vbCrLf _
-            & "Hidden_FilesFolders_Recognize = " & CStr(Hidden_FilesFolders_Recognize) & vbCrLf _
-            & "Default_Position_x = " & CStr(Default_Position_x) & vbCrLf _
-            & "Default_Position_y = " & CStr(Default_Position_y) & vbCrLf _
-            & "Default_Size_x = " & CStr(Default_Size_x) & vbCrLf _
-            & "Default_Size_y = " & CStr(Default_Size_y) & vbCrLf _
-            & "Default_Size_Full = " & CStr(Default_Size_Full) & vbCrLf _
+            & "Last_Open_Folder_Switch = " & Last_Open_Folder_Switch & vbCrLf _
+            & "Hidden_FilesFolders_Recognize = " & Hidden_FilesFolders_Recognize & vbCrLf _
+            & "Default_Position_x = " & Default_Position_x & vbCrLf _
+            & "Default_Position_y = " & Default_Position_y & vbCrLf _
+            & "Default_Size_x = " & Default_Size_x & vbCrLf _
+            & "Default_Size_y = " & Default_Size_y & vbCrLf _
+            & "Default_Size_Full = " & Default_Size_Full & vbCrLf _
             & "Font_Type = " & Font_Type & vbCrLf _
-            & "Font_Size = " & CStr(Font_Size) & vbCrLf _
-            & "TreeView_width = " & CStr(TreeView_width) & vbCrLf _
-            & "myLanguageNo = " & CStr(myLanguageNo)
+            & "Font_Size = " & Font_Size & vbCrLf _
+            & "TreeView_width = " & TreeView_width & vbCrLf _
+            & "myLanguageNo = " & myLanguageNo
     End Sub
 
     '初期化
@@ -264,9 +264,8 @@ Partial Public Class myFormMain
             myFolder = Last_Open_Folder
         ElseIf myCheckExistFolder(Default_Open_Folder) <> "" Then
             'フォルダレター 大文字（笑）
-            Dim myFolderNuke As String = Default_Open_Folder.Substring(0, 1).ToUpperInvariant _
-                                         & Default_Open_Folder.Substring(1, Default_Open_Folder.Length - 1)
-            myFolder = myFolderNuke
+            myFolder = Default_Open_Folder.Substring(0, 1).ToUpperInvariant _
+                       & Default_Open_Folder.Substring(1, Default_Open_Folder.Length - 1)
         Else
             myFolder = My.Application.Info.DirectoryPath
         End If
@@ -537,7 +536,7 @@ Partial Public Class myFormMain
                         & vbCrLf
                 End Select
                 ' Numbers are 1-based positions, so the entry at index 2 is listed as "3 / name".
-                For myCount1 = 0 To CInt(myFilesInfoSort.Length - 1)
+                For myCount1 = 0 To myFilesInfoSort.Length - 1
                     If myFilesInfoCheck(myCount1).SortResult = False Then
                         myMessageTemp = myMessageTemp _
                         & (myCount1 + 1).ToString & " / " & myFilesInfoCheck(myCount1).FileName & vbCrLf
@@ -704,7 +703,7 @@ Partial Public Class myFormMain
                         myMessageTemp = "Sorry, but the sorting of the following folders failed." & vbCrLf _
                         & vbCrLf
                 End Select
-                For myCount1 = 0 To CInt(myFolderInfoSort.Length - 1)
+                For myCount1 = 0 To myFolderInfoSort.Length - 1
                     ' Indexes the Check array with the Sort array's length, so both must have been
                     ' filled to the same size.
                     If myFolderInfoCheck(myCount1).SortResult = False Then

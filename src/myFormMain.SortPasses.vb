@@ -298,19 +298,16 @@ Partial Public Class myFormMain
     ''' myFilesInfo(i).SerialNo is i. myFilesInfo must be at least as long as myFilesInfoSort.
     ''' </summary>
     Private Function myFilesSortUpDownCheck() As Boolean
-        Dim mytempResult As Boolean = True
-        Dim mytempResult2 = False
+        Dim myResult = False
         Dim i As Integer = 0
-        mytempResult2 = False
 
-        mytempResult2 = False
         For i = 0 To myFilesInfoSort.Length - 1
             If Not (myFilesInfo(i).SerialNo = myFilesInfoSort(i).SerialNo) Then
-                mytempResult2 = mytempResult2 Or mytempResult
+                myResult = True
             End If
         Next
 
-        Return mytempResult2
+        Return myResult
 
     End Function
 
@@ -318,19 +315,16 @@ Partial Public Class myFormMain
     ''' This is the same check for folders, against myFolderInfo.
     ''' </summary>
     Private Function myFolderSortUpDownCheck() As Boolean
-        Dim mytempResult As Boolean = True
-        Dim mytempResult2 = False
+        Dim myResult = False
         Dim i As Integer = 0
-        mytempResult2 = False
 
-        mytempResult2 = False
         For i = 0 To myFolderInfoSort.Length - 1
             If Not (myFolderInfo(i).SerialNo = myFolderInfoSort(i).SerialNo) Then
-                mytempResult2 = mytempResult2 Or mytempResult
+                myResult = True
             End If
         Next
 
-        Return mytempResult2
+        Return myResult
 
     End Function
 
@@ -342,15 +336,12 @@ Partial Public Class myFormMain
     ''' many entries as myFilesInfoSort.
     ''' </summary>
     Private Function myFilesSortResultCheck() As Boolean
-        Dim mytempResult As Boolean = True
-        Dim mytempResult2 = False
+        Dim myResult = False
         Dim i As Integer
-        mytempResult2 = False
 
-        mytempResult2 = False
         For i = 0 To myFilesInfoSort.Length - 1
             If Not (myFilesInfoCheck(i).FileName = myFilesInfoSort(i).FileName) Then
-                mytempResult2 = mytempResult2 Or mytempResult
+                myResult = True
                 myFilesInfoSort(i).SortResult = False
                 myFilesInfoCheck(i).SortResult = False
             Else
@@ -359,23 +350,21 @@ Partial Public Class myFormMain
             End If
         Next
 
-        Return mytempResult2
+        Return myResult
     End Function
 
     ''' <summary>
     ''' This is the same check for folders. It sets SortResult the same way.
     ''' </summary>
     Private Function myFolderSortResultCheck() As Boolean
-        Dim mytempResult As Boolean = True
-        Dim mytempResult2 = False
+        Dim myResult = False
         Dim i As Integer
 
-        mytempResult2 = False
         For i = 0 To myFolderInfoSort.Length - 1
             Me.myMessageTemp &= i
 
             If Not (myFolderInfoCheck(i).FolderName = myFolderInfoSort(i).FolderName) Then
-                mytempResult2 = mytempResult2 Or mytempResult
+                myResult = True
                 myFolderInfoSort(i).SortResult = False
                 myFolderInfoCheck(i).SortResult = False
             Else
@@ -384,7 +373,7 @@ Partial Public Class myFormMain
             End If
         Next
 
-        Return mytempResult2
+        Return myResult
     End Function
 
     ''' <summary>

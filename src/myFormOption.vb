@@ -409,7 +409,7 @@ Public Class myFormOption
   ''' </summary>
   Private Sub myFontGet()
     Using dialog As New FontDialog()
-      dialog.Font = New Font(myOptionItem.Font_Type, CType(myOptionItem.Font_Size, Single), myFontStyle)
+      dialog.Font = New Font(myOptionItem.Font_Type, myOptionItem.Font_Size, myFontStyle)
       dialog.AllowScriptChange = False
       dialog.MinSize = TreeViewFontSize_Minimum
       dialog.MaxSize = TreeViewFontSize_Maximum
