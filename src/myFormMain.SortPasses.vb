@@ -4,7 +4,6 @@ Imports System.IO
 Partial Public Class myFormMain
     Inherits System.Windows.Forms.Form
 
-#Region " region 1 "
     Private myTemporaryFolderName As String = "\FileSortDE_Temp"
     Private myTemporaryPre As String = "~FileSortDE_"
     Private myTemporaryPre2 As String = "~FileSortDE2_"
@@ -725,7 +724,5 @@ SkipProcessFolder:
         Next fld
     End Sub
 
-
-#End Region
 
 End Class
